@@ -1,0 +1,66 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents StatusBar As System.Windows.Forms.StatusStrip
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents treeArticles As System.Windows.Forms.TreeView
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents totArticles As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents Words As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents cmdFile As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents cmdNewArticle As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdDeleteArticle As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdRefreshArticles As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmdResetArticle As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmdHideTree As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmdCut As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdCopy As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdPaste As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmdBold As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdItalic As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdStrikeThrough As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdSubScript As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdSuperScript As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmdAlignLeft As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdAlignCenter As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdAlignRight As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdIndentLeft As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdIndentRight As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdBlockQuote As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents cmdUnderline As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdUndo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdRedo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmdCreateLink As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdRemoveLink As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents cmdOrderedList As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdList As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdInsertPara As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdInsertHR As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdFont As System.Windows.Forms.ToolStripButton
+    Friend WithEvents cmdChangeColor As System.Windows.Forms.ToolStripButton
+    Friend WithEvents FontDialog1 As System.Windows.Forms.FontDialog
+    Friend WithEvents ColorDialog1 As System.Windows.Forms.ColorDialog
+    Friend WithEvents cmdRenameArticle As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents cmdCloseApp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripDropDownButton1 As System.Windows.Forms.ToolStripDropDownButton
+    Friend WithEvents NoLanguageToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ASPNETToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CCLIToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CSSToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HTMLToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents JavaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+
+End Class
