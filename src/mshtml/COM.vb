@@ -61,4 +61,41 @@ Public Interface DispHTMLImg
     <DispId(-2147418107)> Property width() As Integer
 End Interface
 
+''' <summary>
+''' The document, dispatch-only with MSHTML's own DispIds: only the members that the forms call.
+''' </summary>
+<[ComImport](),
+InterfaceType(ComInterfaceType.InterfaceIsIDispatch),
+Guid("332C4425-26CB-11D0-B483-00C04FD90119")>
+Public Interface IHTMLDocument2
+    <DispId(1011)>
+    ReadOnly Property images As <MarshalAs(UnmanagedType.Interface)> IHTMLElementCollection
+    <DispId(1017)>
+    ReadOnly Property selection As <MarshalAs(UnmanagedType.Interface)> IHTMLSelectionObject
+    <DispId(1067)>
+    Function createElement(<[In], MarshalAs(UnmanagedType.BStr)> eTag As [String]) As <MarshalAs(UnmanagedType.Interface)> IHTMLElement
+End Interface
+
+<[ComImport](),
+InterfaceType(ComInterfaceType.InterfaceIsIDispatch),
+Guid("3050F1FF-98B5-11CF-BB82-00AA00BDCE0B")>
+Public Interface IHTMLElement
+    <DispId(-2147417611)>
+    Sub setAttribute(<[In], MarshalAs(UnmanagedType.BStr)> strAttributeName As [String], <[In], MarshalAs(UnmanagedType.Struct)> AttributeValue As [Object], <[In]> Optional lFlags As Integer = 1)
+    <DispId(-2147417609)>
+    Function removeAttribute(<[In], MarshalAs(UnmanagedType.BStr)> strAttributeName As [String], <[In]> Optional lFlags As Integer = 1) As Boolean
+    <DispId(-2147417086)> Property innerHTML() As <MarshalAs(UnmanagedType.BStr)> [String]
+    <DispId(-2147417084)> Property outerHTML() As <MarshalAs(UnmanagedType.BStr)> [String]
+End Interface
+
+''' <summary>
+''' The image element as the forms use it: src and width come from DispHTMLImg, which it extends.
+''' </summary>
+<[ComImport](),
+InterfaceType(ComInterfaceType.InterfaceIsIDispatch),
+Guid("3050F51C-98B5-11CF-BB82-00AA00BDCE0B")>
+Public Interface HTMLImg
+    Inherits DispHTMLImg
+End Interface
+
 End Namespace
