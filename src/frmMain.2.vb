@@ -60,7 +60,7 @@ Partial Public Class frmMain
                     articleKey = e.Node.Name
                     ' Article keys are built as "article-" & ID, so "article-12" gives prefix
                     ' "article" and ID "12". A node just added by cmdNewArticle has the key "new"
-                    ' and no ID part.
+                    ' and no ID part until its row is inserted below.
                     articlePrefix = MvField(articleKey, 1, "-")
                     articleID = MvField(articleKey, 2, "-")
                     Select Case articlePrefix
@@ -72,6 +72,7 @@ Partial Public Class frmMain
                             ' must be known before PrepareArticle, because the folder and HTML
                             ' file are named after it.
                             articleID = SQLite.RecordReadToMv("articles", "article", articleTitle, "id", ";", "text")
+                            e.Node.Name = "article-" & articleID
                             ' PrepareArticle has to create the folder and blank file first.
                             ' Otherwise ReadArticle would find no file and show an empty article.
                             PrepareArticle(e.Node, articleID, articleTitle)
