@@ -184,3 +184,16 @@ Public Class JobTests
         Assert.False(Form.Visible)
     End Sub
 End Class
+
+Public Class FontSizeTests
+
+    <Fact>
+    Public Sub Point_sizes_map_onto_the_HTML_scale_with_inclusive_bounds()
+        Dim convert = GetType(frmMain).GetMethod("ConvertFontSizeToHTMLFontSize", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim sizes = {0!, 8.0!, 8.5!, 10.0!, 12.0!, 18.0!, 24.0!, 36.0!, 40.0!}
+        Using form As New frmMain()
+            Dim scale = sizes.Select(Function(s) CInt(convert.Invoke(form, {s}))).ToArray()
+            Assert.Equal({1, 1, 2, 2, 3, 4, 5, 6, 7}, scale)
+        End Using
+    End Sub
+End Class
