@@ -8,6 +8,14 @@ Public Class JobTests
 
     Private ReadOnly BlankArticle As String = File.ReadAllText(Path.Combine(AppPath(), "article.txt"))
 
+    ''' <summary>Runs the command with no node selected: it says so in a message.</summary>
+    Private Sub AskWithoutSelection(ByVal command As ToolStripItem, ByVal message As String)
+        Form.treeArticles.SelectedNode = Nothing
+        Answer("OK")
+        command.PerformClick()
+        Assert.Contains(message, Shown)
+    End Sub
+
     Private Function ArticleFile(ByVal id As Integer) As String
         Return Path.Combine(ArticlesFolder, id.ToString(), id & ".html")
     End Function
@@ -77,10 +85,7 @@ Public Class JobTests
     <Fact>
     Public Sub Delete_asks_then_removes_the_row_folder_and_node()
         Start("Alpha")
-        Form.treeArticles.SelectedNode = Nothing
-        Answer("OK")
-        Form.cmdDeleteArticle.PerformClick()
-        Assert.Contains("select an article to delete", Shown)
+        AskWithoutSelection(Form.cmdDeleteArticle, "select an article to delete")
         UpToTheEngine(Sub() Form.treeArticles.SelectedNode = ArticleNode(1))
         Answer("No")
         Form.cmdDeleteArticle.PerformClick()
@@ -96,10 +101,7 @@ Public Class JobTests
     <Fact>
     Public Sub Reset_asks_then_puts_back_the_blank_article()
         Start("Alpha")
-        Form.treeArticles.SelectedNode = Nothing
-        Answer("OK")
-        Form.cmdResetArticle.PerformClick()
-        Assert.Contains("not selected any article to reset", Shown)
+        AskWithoutSelection(Form.cmdResetArticle, "not selected any article to reset")
         UpToTheEngine(Sub() Form.treeArticles.SelectedNode = ArticleNode(1))
         File.WriteAllText(ArticleFile(1), "<p>edited</p>")
         Answer("No")
@@ -170,10 +172,7 @@ Public Class JobTests
     <Fact>
     Public Sub Publish_without_a_selection_gives_a_message()
         Start()
-        Form.treeArticles.SelectedNode = Nothing
-        Answer("OK")
-        Form.PublishToolStripMenuItem.PerformClick()
-        Assert.Contains("not selected any article to publish", Shown)
+        AskWithoutSelection(Form.PublishToolStripMenuItem, "not selected any article to publish")
     End Sub
 
     <Fact>
