@@ -88,5 +88,6 @@ Public MustInherit Class FormTest
 
     Public Sub Dispose() Implements IDisposable.Dispose
         If Form IsNot Nothing Then Form.Dispose()
+        Directory.Delete(WorkFolder, True)
     End Sub
 End Class
