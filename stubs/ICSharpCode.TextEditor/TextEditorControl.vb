@@ -1,9 +1,7 @@
 ' Stand-in for ICSharpCode.TextEditor, which no registry here serves: the members that frmMain
 ' uses for its HTML source pane. It is a RichTextBox whose SetHighlighting("HTML") colours the
 ' markup of the text it holds.
-Imports System.Drawing
 Imports System.Text.RegularExpressions
-Imports System.Windows.Forms
 
 Namespace ICSharpCode.TextEditor.Document
     Public Enum IndentStyle

@@ -1,9 +1,7 @@
 ' Stand-in for System.Speech, which Mono lacks: the members Speech.vb calls, handing the speaking
 ' on to Debian's espeak-ng. A voice is one line of "espeak-ng --voices"; speech is one espeak-ng
 ' process, paused and resumed with SIGSTOP and SIGCONT.
-Imports System.Collections.Generic
 Imports System.Collections.ObjectModel
-Imports System.Diagnostics
 
 Namespace System.Speech.Synthesis
 
