@@ -180,7 +180,7 @@ Partial Public Class frmMain
             Case "links"
                 GetArticleLinks(articleID)
             Case "zips"
-            Case "articles" 'clear out the html if no article selected
+            Case "root" 'clear out the html if no article selected
                 Call SetHTML("")
                 Me.txtContent.DocumentText = ""
             Case "link"

@@ -83,6 +83,14 @@ Public Class JobTests
     End Sub
 
     <Fact>
+    Public Sub Selecting_the_root_clears_the_HTML_pane()
+        Start()
+        Form.SetHTML("<p>shown article</p>")
+        Form.treeArticles.SelectedNode = Form.treeArticles.Nodes("root")
+        Assert.Equal("", Form.txtHTML.Text)
+    End Sub
+
+    <Fact>
     Public Sub Delete_asks_then_removes_the_row_folder_and_node()
         Start("Alpha")
         AskWithoutSelection(Form.cmdDeleteArticle, "select an article to delete")
