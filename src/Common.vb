@@ -505,6 +505,8 @@ Module Common
                 End If
             Next
         End If
+        ' A blank item skipped at the end leaves the delimiter of the item kept before it.
+        If ExcludeBlank And strRetStr.EndsWith(Delim) Then strRetStr = Left(strRetStr, Len(strRetStr) - Len(Delim))
 
         Return strRetStr
 

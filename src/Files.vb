@@ -783,6 +783,7 @@ Public Class Files
             End If
 
         Catch ex As Exception
+            Return False
 
         End Try
 

@@ -55,6 +55,8 @@ Public Class SQLite
         Dim cmd As SQLiteCommand = OpenCommand(sbCommand.ToString())
         sm.SetSqLiteCommand(cmd, True)
         cmd.ExecuteNonQuery()
+        cmd.Dispose()
+        Connection.Close()
 
     End Sub
     Public Shared Sub UpdateMap(ByVal TableName As String, ByVal sm As Map, ByVal wm As Map)
@@ -67,6 +69,8 @@ Public Class SQLite
         sm.SetSqLiteCommand(cmd, True)
         wm.SetSqLiteCommand(cmd, False)
         cmd.ExecuteNonQuery()
+        cmd.Dispose()
+        Connection.Close()
 
     End Sub
     Public Shared Sub DeleteMap(ByVal TableName As String, ByVal wm As Map)
@@ -77,6 +81,8 @@ Public Class SQLite
         Dim cmd As SQLiteCommand = OpenCommand(sbCommand.ToString())
         wm.SetSqLiteCommand(cmd, True)
         cmd.ExecuteNonQuery()
+        cmd.Dispose()
+        Connection.Close()
     End Sub
     Public Shared Sub CreateIndexes(ByVal Table As String, ParamArray Fields() As String)
         Dim Fld As String
@@ -310,7 +316,7 @@ Public Class SQLite
                     If Len(sField) = 0 Then
                         .Parameters.AddWithValue("@" & sField, DBNull.Value)
                     Else
-                        .Parameters.AddWithValue("@" & sField, IIf(IsDate(PropertyGet(TheClass, sField)), CDate(PropertyGet(TheClass, sField)), DBNull.Value))
+                        .Parameters.AddWithValue("@" & sField, If(IsDate(PropertyGet(TheClass, sField)), CDate(PropertyGet(TheClass, sField)), DBNull.Value))
                     End If
                 Else
                     .Parameters.AddWithValue("@" & sField, PropertyGet(TheClass, sField))
@@ -376,7 +382,7 @@ Public Class SQLite
         Table_Exists = IIf(iFind > 0, True, False)
     End Function
     Public Shared Function Table_Names() As String
-        Dim sSQL As String = "SELECT Table_Name FROM information_schema.tables"
+        Dim sSQL As String = "SELECT name AS Table_Name FROM sqlite_master WHERE type = 'table'"
         Dim oList As List(Of String) = TableDistinctList(sSQL, "Table_Name")
         Table_Names = ListToString(oList, ";")
     End Function
@@ -880,7 +886,7 @@ Public Class SQLite
                     KeyFieldValues = KeyFieldValues & CurrentRecord(sNextKeyField).ToString & FM
                 End If
             Next nNextKeyField
-            SearchResult = DataTableSearch(tblPivot, "ID", "'" & KeyFieldValues & "'")
+            SearchResult = DataTableSearch(tblPivot, "ID", "'" & Replace(KeyFieldValues, "'", "''") & "'")
             If SearchResult.Length <= 0 Then
                 PivotRecord = tblPivot.NewRow
                 FoundValue = False
@@ -1074,7 +1080,7 @@ Public Class SQLite
     Public Shared Function RecordCount(ByVal Qry As String) As Integer
         Dim myDataSet As DataSet = New DataSet
         myDataSet = OpenDataSet(Qry)
-        RecordCount = myDataSet.Tables(0).Rows.Count - 1
+        RecordCount = myDataSet.Tables(0).Rows.Count
     End Function
 
     Public Shared Function NewParamID(ByVal TableName As String, Optional ByVal VerifyAgainst As String = "") As Integer
@@ -1121,6 +1127,7 @@ Public Class SQLite
         Else
             myDataRow = myDataSet.Tables(0).Rows(0)
             myDataRow.BeginEdit()
+            bExists = True
         End If
         Dim ArrFields() As String
         Dim ArrValues() As String
@@ -1129,12 +1136,17 @@ Public Class SQLite
         ArrValues = Split(TbValues, FieldsValuesDelim)
         FldBounds = UBound(ArrFields)
         ReDim Preserve ArrValues(FldBounds)
+        Dim oMap As New Map()
+        Dim oWhere As New Map()
+        oWhere.Put(IdxName, idxValue)
         For x = 0 To FldBounds
             CurrentField = ArrFields(x)
             CurrentValue = ArrValues(x)
             myDataRow.Item(CurrentField) = CurrentValue
+            oMap.Put(CurrentField, myDataRow.Item(CurrentField))
         Next
         myDataRow.AcceptChanges()
+        If bExists Then UpdateMap(TbName, oMap, oWhere) Else InsertMap(TbName, oMap)
         Connection.Close()
     End Sub
     Public Shared Function DataBases(Optional ByVal sUserName As String = "dummy",
@@ -1203,8 +1215,8 @@ Public Class SQLite
 
     Public Shared Function DatabaseDelete(Optional ByVal dbName As String = "") As Boolean
         If Len(dbName) > 0 Then Database = dbName
-        Files.File_Delete(Database & ".db")
-        Return Files.File_Exists(Database & ".db")
+        Files.File_Delete(Database)
+        Return Not Files.File_Exists(Database)
     End Function
   Private Shared _ConnectionString As String = ""
     Public Shared Function OpenConnection(Optional ByVal dbName As String = "", _
@@ -1475,20 +1487,23 @@ Public Class SQLite
     Public Shared Sub Table_Clear(ByVal TblName As String, ByVal cCN As SQLiteConnection)
         RunQuery("DELETE FROM [" & TblName & "]", cCN)
     End Sub
+    ' SQLite has no information_schema: its columns view is made from each table's pragma_table_info.
+    Private Const InformationSchemaColumns As String = "(SELECT m.name AS table_name, p.name AS Column_name, p.cid AS ordinal_position " & _
+                                                       "FROM sqlite_master AS m JOIN pragma_table_info(m.name) AS p WHERE m.type = 'table')"
     Public Shared Function Table_FieldNamesList(ByVal TbName As String) As List(Of String)
-        Dim cSQL As String = "SELECT Column_name FROM information_schema.columns " & _
+        Dim cSQL As String = "SELECT Column_name FROM " & InformationSchemaColumns & " " & _
                                                               "WHERE SUBSTRING(COLUMN_NAME, 1,5) <> '__sys' " & _
                                                               "and table_name = '" & Replace(TbName, "'", "''") & "' ORDER BY ordinal_position ASC"
         Table_FieldNamesList = TableDistinctList(cSQL, "Column_Name")
     End Function
     Public Shared Function Table_FieldNamesList(ByVal TbName As String, ByVal bAddNone As Boolean) As List(Of String)
-        Dim cSQL As String = "SELECT Column_name FROM information_schema.columns " & _
+        Dim cSQL As String = "SELECT Column_name FROM " & InformationSchemaColumns & " " & _
                                                             "WHERE SUBSTRING(COLUMN_NAME, 1,5) <> '__sys' " & _
                                                             "and table_name = '" & Replace(TbName, "'", "''") & "' ORDER BY ordinal_position ASC"
         Table_FieldNamesList = TableDistinctList(cSQL, "Column_Name", "{0}", bAddNone)
     End Function
     Public Shared Function Table_FieldNames(ByVal TbName As String, Optional ByVal bAddNone As Boolean = False, Optional ByVal Delim As String = ";") As String
-        Dim cSQL As String = "SELECT Column_name FROM information_schema.columns " & _
+        Dim cSQL As String = "SELECT Column_name FROM " & InformationSchemaColumns & " " & _
                                                               "WHERE SUBSTRING(COLUMN_NAME, 1,5) <> '__sys' " & _
                                                               "and table_name = '" & Replace(TbName, "'", "''") & "' ORDER BY ordinal_position ASC"
         Dim oList As List(Of String) = TableDistinctList(cSQL, "Column_Name", "{0}", bAddNone)

@@ -25,6 +25,7 @@ Public Class Speech
 
     Public Shared Sub Initialize()
 
+        If synth IsNot Nothing Then synth.Dispose()
         synth = New SpeechSynthesizer()
         synth.SetOutputToDefaultAudioDevice()
         Paused = False
@@ -53,6 +54,7 @@ Public Class Speech
         synth.Volume = 100
         ' Throws unless the name is an installed voice, such as one returned by GetVoices.
         synth.SelectVoice(strVoice) 'e.g. "Microsoft Anna"
+        If synth.State = SynthesizerState.Paused Then synth.Resume()
         synth.SpeakAsync(strText)
         Paused = False
 
@@ -83,6 +85,7 @@ Public Class Speech
     Public Shared Sub ResumeSpeaking()
 
         synth.Resume()
+        If synth.State = SynthesizerState.Speaking Then Paused = False
 
     End Sub
 

@@ -68,10 +68,10 @@ Partial Public Class frmMain
                             Dim oMap As New Map()
                             oMap.Put("article", articleTitle)
                             SQLite.InsertMap("articles", oMap)
-                            ' The new row's id is found by matching the title just inserted. It
-                            ' must be known before PrepareArticle, because the folder and HTML
+                            ' The new row's id is the highest, as ids only grow; titles may repeat.
+                            ' It must be known before PrepareArticle, because the folder and HTML
                             ' file are named after it.
-                            articleID = SQLite.RecordReadToMv("articles", "article", articleTitle, "id", ";", "text")
+                            articleID = SQLite.TableMaxValue("articles", "id").ToString
                             e.Node.Name = "article-" & articleID
                             ' PrepareArticle has to create the folder and blank file first.
                             ' Otherwise ReadArticle would find no file and show an empty article.
@@ -169,8 +169,11 @@ Partial Public Class frmMain
             StatusMessage(StatusBar, "Words: " & articleWords & " |", 2)
             txtContent.ActiveXInstance.document.designmode = "On"
             txtContent.Tag = articleFile
-            ' Links and media are read from txtContent's DOM, so they depend on DocumentText
-            ' having been set above.
+            ' Links and media are read from txtContent's DOM, so they wait until the DocumentText
+            ' set above has loaded.
+            Do While txtContent.ReadyState <> WebBrowserReadyState.Complete
+                Application.DoEvents()
+            Loop
             GetArticleLinks(ID)
             GetArticleMedia(ID)
             ' Counts the whole article folder, including BAK, the copied images and quote.gif.
@@ -281,7 +284,7 @@ Partial Public Class frmMain
   
     Private Sub cmdResetArticle_Click(sender As Object, e As EventArgs) Handles cmdResetArticle.Click
         SelectedArticle = treeArticles.SelectedNode
-        If TypeName(SelectedArticle) = "Nothing" Then
+        If TypeName(SelectedArticle) = "Nothing" OrElse Len(MvField(SelectedArticle.Name, 2, "-")) = 0 Then
             MyMsgBox("You have not selected any article to reset yet!", "o", "e", "", False, "", "", "")
             Exit Sub
         End If
@@ -358,8 +361,8 @@ Partial Public Class frmMain
     Private Sub RunCommand(ByVal sCommand As String)
 
         Try
-            ' If ExecCommand or SaveContent throws, the message names the command and Timer1 stays
-            ' disabled.
+            ' If ExecCommand or SaveContent throws, the message names the command and Timer1 is
+            ' turned on again.
             Timer1.Enabled = False
             txtContent.Document.ExecCommand(sCommand, False, "")
             txtContent.Document.Body.Focus()
@@ -368,6 +371,7 @@ Partial Public Class frmMain
 
         Catch ex As System.Exception
             MyMsgBox("The command could not be executed!", "o", "e", sCommand, False, "", "", "")
+            Timer1.Enabled = True
 
         End Try
     End Sub

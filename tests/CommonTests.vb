@@ -23,6 +23,8 @@ Public Class CommonTests
         Assert.Equal("a;b", RemDelim("a;b", ";"))
         Assert.Equal("a; b", MvRemoveBlanks("a;; ; b;", ";"))
         Assert.Equal("a;b;B", MvRemoveDuplicates("a; b;a;;B", ";"))
+        Assert.Equal("a;b", MvFromArray({"a", "b", " "}, ";", 0, True, False, True))
+        Assert.Equal("b;a", MvFromArray({" ", "a", "b"}, ";", 0, True, True, True))
     End Sub
 
     <Fact>

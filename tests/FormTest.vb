@@ -53,7 +53,7 @@ Public MustInherit Class FormTest
         Return Query("SELECT article FROM articles ORDER BY id").Rows.Cast(Of DataRow)().Select(Function(r) CStr(r(0))).ToArray()
     End Function
 
-    ''' <summary>Answers the next message box, once it opens, with the button of that text.</summary>
+    ''' <summary>Answers the next message box, once it opens, with the button of that text, or else its last.</summary>
     Protected Sub Answer(ByVal button As String)
         Dim timer As New Timer With {.Interval = 100}
         AddHandler timer.Tick,
@@ -62,7 +62,9 @@ Public MustInherit Class FormTest
                 If box Is Nothing Then Return
                 timer.Stop()
                 Shown = CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box))
-                box.Controls.OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = button).PerformClick()
+                Dim buttons = box.Controls.OfType(Of Button)()
+                Dim chosen As Button = If(buttons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = button), buttons.Last())
+                chosen.PerformClick()
             End Sub
         timer.Start()
     End Sub

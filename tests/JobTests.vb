@@ -45,6 +45,11 @@ Public Class JobTests
         Assert.Equal(BlankArticle & vbCrLf, File.ReadAllText(ArticleFile(1)))
         Assert.True(File.Exists(Path.Combine(ArticlesFolder, "1", "quote.gif")))
         Assert.True(Directory.Exists(Path.Combine(ArticlesFolder, "1", "BAK")))
+        Form.cmdNewArticle.PerformClick()
+        Dim namesake As TreeNode = Form.treeArticles.SelectedNode
+        UpToTheEngine(Sub() TypeLabel(namesake, "Alpha"))
+        Assert.Equal("article-2", namesake.Name)
+        Assert.True(File.Exists(ArticleFile(2)))
     End Sub
 
     <Fact>
@@ -94,6 +99,10 @@ Public Class JobTests
     Public Sub Delete_asks_then_removes_the_row_folder_and_node()
         Start("Alpha")
         AskWithoutSelection(Form.cmdDeleteArticle, "select an article to delete")
+        Form.treeArticles.SelectedNode = Form.treeArticles.Nodes("root")
+        Answer("OK")
+        Form.cmdDeleteArticle.PerformClick()
+        Assert.Contains("select an article to delete", Shown)
         UpToTheEngine(Sub() Form.treeArticles.SelectedNode = ArticleNode(1))
         Answer("No")
         Form.cmdDeleteArticle.PerformClick()

@@ -37,9 +37,55 @@ Public Class SQLiteTests
         Assert.True(SQLite.RecordExists("articles", "article", "Alpha"))
         Assert.False(SQLite.RecordExists("articles", "id", "2", "integer"))
         Assert.True(SQLite.RecordExists("select id from articles where id = 1"))
+        Assert.Equal(1, SQLite.RecordCount("select id from articles"))
         Assert.True(SQLite.RecordDelete("articles", "id", "1", "integer"))
         Assert.False(SQLite.RecordExists("articles", "id", "1", "integer"))
         Assert.Null(SQLite.OpenDataTable("select * from missing"))
+    End Sub
+
+    ''' <summary>What SQLite.Save and SQLite.Read take: the fields by name, and which of them are dates.</summary>
+    Public Class Post
+        Public Property ID As Integer = -1
+        Public Property IsNew As Boolean
+        Public Property Exists As Boolean
+        Public Property FieldsToUpdate As String = "*"
+        Public Property DateFields As String = "posted"
+        Public Property article As String
+        Public Property posted As String = ""
+    End Class
+
+    <Fact>
+    Public Sub Objects_are_saved_and_read_with_all_their_fields()
+        SQLite.RunQuery("CREATE TABLE posts (id INTEGER, article TEXT, posted DATETIME)")
+        Assert.True(SQLite.Table_Exists("posts"))
+        Assert.Equal("id,article,posted", SQLite.Table_FieldNames("posts", False, ","))
+        SQLite.Save("posts", "id", New Post With {.article = "Alpha"})
+        Dim read As New Post
+        SQLite.Read("posts", "id", "1", SQLite.FieldType.OfInteger, read)
+        Assert.True(read.Exists)
+        Assert.Equal("Alpha", read.article)
+    End Sub
+
+    <Fact>
+    Public Sub Each_NewParamID_is_stored_and_so_new()
+        SQLite.RunQuery("CREATE TABLE Param (TableName TEXT, Sequence INTEGER)")
+        Assert.Equal(1, SQLite.NewParamID("articles"))
+        Assert.Equal(2, SQLite.NewParamID("articles"))
+    End Sub
+
+    <Fact>
+    Public Sub Pivot_sums_rows_whose_keys_hold_an_apostrophe()
+        Dim source As New DataSet()
+        Dim sales As DataTable = source.Tables.Add("sales")
+        sales.Columns.Add("name")
+        sales.Columns.Add("month")
+        sales.Columns.Add("amount")
+        sales.Rows.Add("O'Brien", "Jan", "5")
+        sales.Rows.Add("O'Brien", "Feb", "3")
+        Dim names As String = ""
+        Dim pivot As DataTable = SQLite.PivotTable("u", source, "name", "month", "amount", names).Tables(0)
+        Assert.Equal(1, pivot.Rows.Count)
+        Assert.Equal(8.0, pivot.Rows(0)("amount"))
     End Sub
 
     <Fact>

@@ -22,6 +22,7 @@ Namespace System.Speech.Synthesis
     End Class
 
     Public Class SpeechSynthesizer
+        Implements IDisposable
         Public Property Rate As Integer = 0
         Public Property Volume As Integer = 100
         Private voice As VoiceInfo
@@ -75,6 +76,11 @@ Namespace System.Speech.Synthesis
 
         Public Sub [Resume]()
             If State = SynthesizerState.Paused Then Signal("CONT") : isPaused = False
+        End Sub
+
+        ''' <summary>Ends the speech, paused or not.</summary>
+        Public Sub Dispose() Implements IDisposable.Dispose
+            If State <> SynthesizerState.Ready Then speaker.Kill()
         End Sub
 
         Private Sub Signal(ByVal name As String)
