@@ -20,6 +20,14 @@ Public Class JobTests
         Return Path.Combine(ArticlesFolder, id.ToString(), id & ".html")
     End Function
 
+    ''' <summary>File > New, then the title typed in, up to where the engine stops it.</summary>
+    Private Function NewArticle(ByVal title As String) As TreeNode
+        Form.cmdNewArticle.PerformClick()
+        Dim node As TreeNode = Form.treeArticles.SelectedNode
+        UpToTheEngine(Sub() TypeLabel(node, title))
+        Return node
+    End Function
+
     <Fact>
     Public Sub Start_lists_the_rows_and_makes_each_folder()
         Start("Beta", "Alpha")
@@ -36,18 +44,14 @@ Public Class JobTests
     <Fact>
     Public Sub New_article_inserts_its_row_and_prepares_its_folder()
         Start()
-        Form.cmdNewArticle.PerformClick()
-        Dim node As TreeNode = Form.treeArticles.SelectedNode
-        UpToTheEngine(Sub() TypeLabel(node, "  Alpha "))
+        Dim node As TreeNode = NewArticle("  Alpha ")
         Assert.Equal({"Alpha"}, Titles())
         Assert.Equal("article-1", node.Name)
         Assert.Equal({"zips-1", "images-1", "links-1"}, node.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Name).ToArray())
         Assert.Equal(BlankArticle & vbCrLf, File.ReadAllText(ArticleFile(1)))
         Assert.True(File.Exists(Path.Combine(ArticlesFolder, "1", "quote.gif")))
         Assert.True(Directory.Exists(Path.Combine(ArticlesFolder, "1", "BAK")))
-        Form.cmdNewArticle.PerformClick()
-        Dim namesake As TreeNode = Form.treeArticles.SelectedNode
-        UpToTheEngine(Sub() TypeLabel(namesake, "Alpha"))
+        Dim namesake As TreeNode = NewArticle("Alpha")
         Assert.Equal("article-2", namesake.Name)
         Assert.True(File.Exists(ArticleFile(2)))
     End Sub
@@ -70,9 +74,7 @@ Public Class JobTests
     <Fact>
     Public Sub Rename_updates_the_row_of_an_article_made_by_New()
         Start()
-        Form.cmdNewArticle.PerformClick()
-        Dim node As TreeNode = Form.treeArticles.SelectedNode
-        UpToTheEngine(Sub() TypeLabel(node, "Alpha"))
+        Dim node As TreeNode = NewArticle("Alpha")
         Form.cmdRenameArticle.PerformClick()
         UpToTheEngine(Sub() TypeLabel(node, "Beta"))
         Assert.Equal({"Beta"}, Titles())
