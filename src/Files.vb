@@ -447,10 +447,16 @@ Public Class Files
         'Use the DESCryptoServiceProvider object to decrypt 
         'the encrypted file
         Dim oFileStreamDecrypted As New CryptoStream(oFileStream, desdecrypt, CryptoStreamMode.Read)
-        Dim strEncoded As String = New StreamReader(oFileStreamDecrypted, New System.Text.UnicodeEncoding()) _
+        Dim strEncoded As String
+        Try
+            strEncoded = New StreamReader(oFileStreamDecrypted, New System.Text.UnicodeEncoding()) _
                                    .ReadToEnd
-        'Decode the secured file from the CryptoStream object
-        oFileStreamDecrypted.Close()
+            'Decode the secured file from the CryptoStream object
+        Finally
+            'Both streams are closed, the file first, also when a corrupt or plain file cannot be decrypted
+            oFileStream.Close()
+            oFileStreamDecrypted.Close()
+        End Try
 
         Return strEncoded
 
@@ -470,9 +476,17 @@ Public Class Files
         End If
         Select Case Operation.ToLower
             Case "open"
-                Dim MyProcess As Process = Process.Start(sFileName, WindowState)
+                ' The file opens with its default program in the given window style; the caller does
+                ' not wait for the viewer to close.
+                Dim StartInfo As New ProcessStartInfo(sFileName)
+                Select Case WindowState
+                    Case AppWinStyle.Hide : StartInfo.WindowStyle = ProcessWindowStyle.Hidden
+                    Case AppWinStyle.MinimizedFocus, AppWinStyle.MinimizedNoFocus : StartInfo.WindowStyle = ProcessWindowStyle.Minimized
+                    Case AppWinStyle.MaximizedFocus : StartInfo.WindowStyle = ProcessWindowStyle.Maximized
+                End Select
+                Dim MyProcess As Process = Process.Start(StartInfo)
                 If MyProcess IsNot Nothing Then
-                    MyProcess.WaitForExit()
+                    MyProcess.Dispose()
                 End If
             Case "print"
 

@@ -1244,6 +1244,8 @@ Public Class SQLite
                 UserName = ""
             End If
 
+            ' The connection opened before is closed first, so that its file handle is not left behind.
+            If Connection IsNot Nothing Then Connection.Close()
             Connection = New SQLiteConnection(ConnectionString)
             Connection.Open()
             DatabaseEngine = DbEngineEnum.SQLLite
