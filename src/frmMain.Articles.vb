@@ -319,7 +319,7 @@ Partial Public Class frmMain
 #End Region
 
 #Region "Toolbar Menu Handlers"
-    Private Sub ToolStripButton1_Click_1(sender As Object, e As EventArgs) Handles cmdHideTree.Click
+    Private Sub cmdHideTree_Click(sender As Object, e As EventArgs) Handles cmdHideTree.Click
         Splits()
     End Sub
 

@@ -245,7 +245,7 @@ Partial Public Class frmMain
         Application.Exit()
     End Sub
 
-    Private Sub ToolStripButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrintPreview.Click
+    Private Sub cmdPrintPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrintPreview.Click
         txtContent.ShowPrintPreviewDialog()
     End Sub
 
@@ -472,7 +472,7 @@ Partial Public Class frmMain
     End Sub
 
 
-    Private Sub txtContent_DocumentCompleted_1(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs) Handles txtContent.DocumentCompleted
+    Private Sub txtContent_DocumentCompleted(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs) Handles txtContent.DocumentCompleted
         ' Every document that finishes loading is made editable, including navigated links and
         ' media files, not just articles.
         txtContent.Document.Body.SetAttribute("contentEditable", "true")
@@ -643,7 +643,7 @@ Partial Public Class frmMain
         Timer1.Enabled = True
     End Sub
 
-    Private Sub ToolStripLabel1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShowHTML.Click
+    Private Sub ShowHTML_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShowHTML.Click
         ' This toggles the second panel of the split container, showing or hiding it.
         Dim isCollapsed As Boolean = SplitContainer2.Panel2Collapsed
         If isCollapsed = True Then
