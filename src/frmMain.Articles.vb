@@ -384,9 +384,9 @@ Partial Public Class frmMain
         Dim html As New StringBuilder
 
         html.Append("<div class=")
-        html.Append(""""c.ToString)
+        html.Append("""")
         html.Append("op")
-        html.Append(""""c.ToString)
+        html.Append("""")
         html.Append(">Quote:</div>")
 
         d = txtContent.Document.DomDocument
@@ -554,10 +554,10 @@ Partial Public Class frmMain
         If nodeFound = True Then
             Dim counter As Integer = 0
             articleNode.Nodes.Clear()
-            For Each form As HtmlElement In txtContent.Document.Links
+            For Each link As HtmlElement In txtContent.Document.Links
                 counter = counter + 1
                 sName = "link-" & ID & "-" & counter
-                srcURL = form.GetAttribute("href")
+                srcURL = link.GetAttribute("href")
                 articleNode.Nodes.Add(sName, srcURL, "link", "link")
                 Application.DoEvents()
             Next

@@ -208,17 +208,17 @@ Partial Public Class frmMain
         If Len(txtContent.Tag) = 0 Then Exit Sub
         Dim SelectedArticle As TreeNode = treeArticles.SelectedNode
         If TypeName(SelectedArticle) = "Nothing" Then Exit Sub
-        Dim XName = SelectedArticle.Name
-        Dim articleID As String = MvField(XName, 2, "-")
+        Dim nodeKey = SelectedArticle.Name
+        Dim articleID As String = MvField(nodeKey, 2, "-")
         ' Only "article" and "images" nodes are written to disk. Link, media and folder nodes fall
         ' through without saving, even though the browser shows their content.
-        Select Case MvField(XName, 1, "-")
+        Select Case MvField(nodeKey, 1, "-")
             Case "article", "images"
                 ' The whole html element is saved, head included, not just the body.
-                Dim XPath As String = txtContent.Document.Body.Parent.OuterHtml
+                Dim articleHtml As String = txtContent.Document.Body.Parent.OuterHtml
                 ' The "{{article}}" placeholder is replaced with the value of articleTitle at the
                 ' moment of each save.
-                XPath = XPath.Replace("{{article}}", articleTitle)
+                articleHtml = articleHtml.Replace("{{article}}", articleTitle)
 
                 ' The backup name is built from the long date and long time with every "/", "\"
                 ' and ":" turned into "-", since those characters cannot appear in a file name. A
@@ -230,9 +230,9 @@ Partial Public Class frmMain
                 Dim bakup As String = articlesPath & "\" & articleID & "\BAK\" & articleID & "-" & fileUpdateDate & ".html"
                 ' The backup is written before the current file, so a failure while updating the
                 ' current file still leaves this save's content in BAK.
-                File_Update(bakup, XPath, False) 'backup current version
-                Dim retVal As Boolean = File_Update(CStr(txtContent.Tag), XPath, False) 'update current version
-                Call SetHTML(XPath)
+                File_Update(bakup, articleHtml, False) 'backup current version
+                File_Update(CStr(txtContent.Tag), articleHtml, False) 'update current version
+                Call SetHTML(articleHtml)
                 Dim dirSize As Long = Dir_Size(articlePath)
                 Dim dirName As String = File_SizeName(dirSize)
                 StatusMessage(StatusBar, "Size: " & dirName & " |", 4)
@@ -493,7 +493,7 @@ Partial Public Class frmMain
         Call UpdateImageSizes(600)
         Timer1.Enabled = True
     End Sub
-    Private Sub UpdateImageSizes(ByVal intAccepted As Integer)
+    Private Sub UpdateImageSizes(ByVal maxWidth As Integer)
         Dim xDoc As mshtml.IHTMLDocument2 = DirectCast(txtContent.Document.DomDocument, mshtml.IHTMLDocument2)
         Dim oImage As mshtml.HTMLImg
         Dim Width As Integer
@@ -502,8 +502,8 @@ Partial Public Class frmMain
                 Width = oImage.width
                 ' Images at or below the threshold are left untouched. Only the width is changed,
                 ' never the height.
-                If Width > intAccepted Then
-                    oImage.width = 600
+                If Width > maxWidth Then
+                    oImage.width = maxWidth
                 End If
             End If
         Next
@@ -511,14 +511,14 @@ Partial Public Class frmMain
         SaveContent()
 
     End Sub
-    Private Sub PutBorderOnImages(ByVal intAccepted As Integer)
+    Private Sub PutBorderOnImages(ByVal borderWidth As Integer)
         Dim xDoc As mshtml.IHTMLDocument2 = DirectCast(txtContent.Document.DomDocument, mshtml.IHTMLDocument2)
         Dim oImage As mshtml.HTMLImg
         For Each oImage In xDoc.images
             If Not (oImage Is Nothing) Then
                 ' The flag value 1 makes MSHTML match the attribute name case-sensitively. The
                 ' border width is written as a string attribute.
-                DirectCast(oImage, mshtml.DispHTMLImg).setAttribute("border", intAccepted.ToString, 1)
+                DirectCast(oImage, mshtml.DispHTMLImg).setAttribute("border", borderWidth.ToString, 1)
             End If
             ' DoEvents lets other messages run in the middle of the loop. Callers switch the
             ' autosave timer off first, so a tick cannot save a document whose images are only
@@ -654,12 +654,12 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub cmdAddAnchor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAddAnchor.Click
-        Dim tat As String = InputBox("Please enter the bookmark name below:", "BookMark Name", "BookMark1")
+        Dim bookmarkName As String = InputBox("Please enter the bookmark name below:", "BookMark Name", "BookMark1")
         ' InputBox returns an empty string on Cancel, so cancelling and entering an empty name
         ' both leave without adding a bookmark.
-        If Len(tat) = 0 Then Exit Sub
+        If Len(bookmarkName) = 0 Then Exit Sub
         Timer1.Enabled = False
-        txtContent.Document.ExecCommand("CreateBookmark", False, tat)
+        txtContent.Document.ExecCommand("CreateBookmark", False, bookmarkName)
         txtContent.Document.Body.Focus()
         SaveContent()
         Timer1.Enabled = True
@@ -710,14 +710,14 @@ Partial Public Class frmMain
     ''' The selection's HTML is copied into a new element, and that element's outer HTML is pasted
     ''' back over the selection, replacing it. An empty selection inserts an empty element.
     ''' </summary>
-    Private Sub WrapSelection(ByVal elementX As String)
+    Private Sub WrapSelection(ByVal tagName As String)
 
 
         Dim xDoc As mshtml.IHTMLDocument2 = DirectCast(txtContent.Document.DomDocument, mshtml.IHTMLDocument2)
 
         Dim element As IHTMLElement
         Dim tRange As IHTMLTxtRange = DirectCast(xDoc.selection.createRange(), IHTMLTxtRange)
-        element = xDoc.createElement(elementX)
+        element = xDoc.createElement(tagName)
         element.innerHTML = tRange.htmlText
         tRange.pasteHTML(element.outerHTML)
 
