@@ -121,40 +121,39 @@ Module Common
 
             Case "c" 'Abort, Retry, Ignore
 
-                ' "c" and "ari" both give AbortRetryIgnore (2). An unrecognised code leaves 0,
-                ' which is OK only.
-                lngStyle = 2
+                ' "c" and "ari" both give AbortRetryIgnore. An unrecognised code leaves OkOnly.
+                lngStyle = MsgBoxStyle.AbortRetryIgnore
             Case "o" 'OK
 
-                lngStyle = 0
+                lngStyle = MsgBoxStyle.OkOnly
             Case "oc" 'OK, Cancel
 
-                lngStyle = 1
+                lngStyle = MsgBoxStyle.OkCancel
             Case "rc" 'Retry Cancel
 
-                lngStyle = 5
+                lngStyle = MsgBoxStyle.RetryCancel
             Case "yn" 'No Yes
 
-                lngStyle = 4
+                lngStyle = MsgBoxStyle.YesNo
             Case "ari" 'Abort, Retry, Ignore
-                lngStyle = 2
+                lngStyle = MsgBoxStyle.AbortRetryIgnore
         End Select
 
-        ' The default "e" gives the warning icon (48). An unrecognised code adds no icon.
+        ' The default "e" gives the warning icon (Exclamation). An unrecognised code adds no icon.
         Select Case strIcon.ToLower
             Case "i", "t" 'Information
-                lngStyle = lngStyle + 64
+                lngStyle = lngStyle + MsgBoxStyle.Information
             Case "w", "e" 'Warning
-                lngStyle = lngStyle + 48
+                lngStyle = lngStyle + MsgBoxStyle.Exclamation
             Case "c" 'Critical Message
-                lngStyle = lngStyle + 16
+                lngStyle = lngStyle + MsgBoxStyle.Critical
             Case "q" 'Question
-                lngStyle = lngStyle + 32
+                lngStyle = lngStyle + MsgBoxStyle.Question
         End Select
 
-        ' 4096 is MsgBoxStyle.SystemModal. The second button is always the default, whatever the
+        ' The box is system modal, and the second button is always the default, whatever the
         ' button code.
-        lngStyle += 4096
+        lngStyle += MsgBoxStyle.SystemModal
 
         lngStyle = lngStyle Or MsgBoxStyle.DefaultButton2
 
