@@ -13,7 +13,7 @@ Public Class Map
 
     Public MapDict As Dictionary(Of Object, Object)
     Public IsInitialized As Boolean = False
-    Private Quote As String = """".ToString
+    Private Quote As String = """"
 
 #End Region
 

@@ -221,7 +221,6 @@ Public Class SQLite
 
         Dim FromTable As New DataTable
         Dim ds As DataRow
-        Dim sFieldName As String
         Dim Indx As Integer
         Dim FieldValue As Object
         Dim sValueName As String
@@ -275,7 +274,7 @@ Public Class SQLite
         FromTable.Dispose()
     End Sub
     Public Shared Sub Save(ByVal TableName As String, ByVal PrimaryKey As String, ByRef TheClass As Object)
-        Dim Cmd, Sql As String
+        Dim Cmd As String
         Dim iField As Integer
         Dim arrVals As String
         Dim Ind As Integer
@@ -789,7 +788,6 @@ Public Class SQLite
         Dim nUbKeyFieldArrayBounds As Integer ' This is used to hold the UBound() value for arrayofkeyfields.
         Dim PivotRecord As DataRow
         Dim CurrentRecord As DataRow
-        Dim CurrentField As DataColumn
         Dim KeyFieldValues As String            ' This is a temp value that is used to hold the record key
         Dim SearchResult() As DataRow           ' This is what the searched rows will be put into via Datatable.Select()
         Dim SumFieldData As String          ' This is used to hold the Current Record.Sumfield value
@@ -797,14 +795,10 @@ Public Class SQLite
         Dim I As Integer                                ' This is used as a counter
         Dim tblPivot As New DataTable(usrName & "PivotTable")
         Dim FoundValue As Boolean
-        Dim PivotField As Boolean
-        Dim sPivotValue As String
         Dim sPivotFieldsNames As String
         Dim PivotDS As DataSet
-        Dim nLen As Integer
         Dim FldBounds As Integer
         Dim X As String
-        Dim MyPivotField As String
         Dim ColumnIndex As Integer
         Dim KEY_COLUMNS(0) As DataColumn
         PivotDS = New DataSet
@@ -1273,7 +1267,7 @@ Public Class SQLite
                                              Optional ByVal OutputFormat As String = "{0}",
                                              Optional ByVal bAddNone As Boolean = False,
                                              Optional ByVal bIsDate As Boolean = False, Optional ByVal Delim As String = ";") As List(Of String)
-        Dim output, sField As String
+        Dim sField As String
         Dim Ub As Integer
         Dim lCount As Long
         Dim cValue As String = ""
