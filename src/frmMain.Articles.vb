@@ -283,8 +283,7 @@ Partial Public Class frmMain
 
   
     Private Sub cmdResetArticle_Click(sender As Object, e As EventArgs) Handles cmdResetArticle.Click
-        SelectedArticle = treeArticles.SelectedNode
-        If TypeName(SelectedArticle) = "Nothing" OrElse Len(MvField(SelectedArticle.Name, 2, "-")) = 0 Then
+        If Len(GetArticleID()) = 0 Then
             MyMsgBox("You have not selected any article to reset yet!", "o", "e", "", False, "", "", "")
             Exit Sub
         End If

@@ -443,8 +443,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub cmdDeleteArticle_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDeleteArticle.Click
-        SelectedArticle = treeArticles.SelectedNode
-        If TypeName(SelectedArticle) = "Nothing" OrElse Len(MvField(SelectedArticle.Name, 2, "-")) = 0 Then
+        If Len(GetArticleID()) = 0 Then
             Call MyMsgBox("You need to select an article to delete first!", "o", "e", "Delete Article", False, "", "", "")
             Exit Sub
         End If
